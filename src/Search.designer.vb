@@ -1,0 +1,271 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Search
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Search))
+        Me.Panel1 = New System.Windows.Forms.Panel
+        Me.ImgDown = New System.Windows.Forms.PictureBox
+        Me.ImgUp = New System.Windows.Forms.PictureBox
+        Me.ImgSearch = New System.Windows.Forms.PictureBox
+        Me.Button12 = New System.Windows.Forms.Button
+        Me.Button8 = New System.Windows.Forms.Button
+        Me.Button9 = New System.Windows.Forms.Button
+        Me.Button10 = New System.Windows.Forms.Button
+        Me.Button11 = New System.Windows.Forms.Button
+        Me.Button7 = New System.Windows.Forms.Button
+        Me.Button6 = New System.Windows.Forms.Button
+        Me.Button5 = New System.Windows.Forms.Button
+        Me.Button4 = New System.Windows.Forms.Button
+        Me.Button3 = New System.Windows.Forms.Button
+        Me.Button2 = New System.Windows.Forms.Button
+        Me.Button1 = New System.Windows.Forms.Button
+        Me.Teclado = New Microsoft.WindowsCE.Forms.InputPanel(Me.components)
+        Me.Pesquisa = New System.Windows.Forms.TextBox
+        Me.ImgMesa = New System.Windows.Forms.PictureBox
+        Me.Panel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Panel1
+        '
+        Me.Panel1.BackColor = System.Drawing.Color.White
+        Me.Panel1.Controls.Add(Me.ImgMesa)
+        Me.Panel1.Controls.Add(Me.Pesquisa)
+        Me.Panel1.Controls.Add(Me.ImgDown)
+        Me.Panel1.Controls.Add(Me.ImgUp)
+        Me.Panel1.Controls.Add(Me.ImgSearch)
+        Me.Panel1.Controls.Add(Me.Button12)
+        Me.Panel1.Controls.Add(Me.Button8)
+        Me.Panel1.Controls.Add(Me.Button9)
+        Me.Panel1.Controls.Add(Me.Button10)
+        Me.Panel1.Controls.Add(Me.Button11)
+        Me.Panel1.Controls.Add(Me.Button7)
+        Me.Panel1.Controls.Add(Me.Button6)
+        Me.Panel1.Controls.Add(Me.Button5)
+        Me.Panel1.Controls.Add(Me.Button4)
+        Me.Panel1.Controls.Add(Me.Button3)
+        Me.Panel1.Controls.Add(Me.Button2)
+        Me.Panel1.Controls.Add(Me.Button1)
+        Me.Panel1.Location = New System.Drawing.Point(0, 0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(240, 294)
+        '
+        'ImgDown
+        '
+        Me.ImgDown.Image = CType(resources.GetObject("ImgDown.Image"), System.Drawing.Image)
+        Me.ImgDown.Location = New System.Drawing.Point(181, 148)
+        Me.ImgDown.Name = "ImgDown"
+        Me.ImgDown.Size = New System.Drawing.Size(56, 79)
+        Me.ImgDown.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
+        Me.ImgDown.Visible = False
+        '
+        'ImgUp
+        '
+        Me.ImgUp.Image = CType(resources.GetObject("ImgUp.Image"), System.Drawing.Image)
+        Me.ImgUp.Location = New System.Drawing.Point(181, 63)
+        Me.ImgUp.Name = "ImgUp"
+        Me.ImgUp.Size = New System.Drawing.Size(56, 79)
+        Me.ImgUp.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
+        Me.ImgUp.Visible = False
+        '
+        'ImgSearch
+        '
+        Me.ImgSearch.Image = CType(resources.GetObject("ImgSearch.Image"), System.Drawing.Image)
+        Me.ImgSearch.Location = New System.Drawing.Point(181, 3)
+        Me.ImgSearch.Name = "ImgSearch"
+        Me.ImgSearch.Size = New System.Drawing.Size(56, 45)
+        Me.ImgSearch.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
+        Me.ImgSearch.Visible = False
+        '
+        'Button12
+        '
+        Me.Button12.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.Button12.Location = New System.Drawing.Point(92, 251)
+        Me.Button12.Name = "Button12"
+        Me.Button12.Size = New System.Drawing.Size(86, 39)
+        Me.Button12.TabIndex = 86
+        Me.Button12.Text = "Button12"
+        Me.Button12.Visible = False
+        '
+        'Button8
+        '
+        Me.Button8.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.Button8.Location = New System.Drawing.Point(92, 91)
+        Me.Button8.Name = "Button8"
+        Me.Button8.Size = New System.Drawing.Size(86, 39)
+        Me.Button8.TabIndex = 85
+        Me.Button8.Text = "Button8"
+        Me.Button8.Visible = False
+        '
+        'Button9
+        '
+        Me.Button9.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.Button9.Location = New System.Drawing.Point(92, 131)
+        Me.Button9.Name = "Button9"
+        Me.Button9.Size = New System.Drawing.Size(86, 39)
+        Me.Button9.TabIndex = 84
+        Me.Button9.Text = "Button9"
+        Me.Button9.Visible = False
+        '
+        'Button10
+        '
+        Me.Button10.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.Button10.Location = New System.Drawing.Point(92, 171)
+        Me.Button10.Name = "Button10"
+        Me.Button10.Size = New System.Drawing.Size(86, 39)
+        Me.Button10.TabIndex = 83
+        Me.Button10.Text = "Button10"
+        Me.Button10.Visible = False
+        '
+        'Button11
+        '
+        Me.Button11.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.Button11.Location = New System.Drawing.Point(92, 211)
+        Me.Button11.Name = "Button11"
+        Me.Button11.Size = New System.Drawing.Size(86, 39)
+        Me.Button11.TabIndex = 82
+        Me.Button11.Text = "Button11"
+        Me.Button11.Visible = False
+        '
+        'Button7
+        '
+        Me.Button7.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.Button7.Location = New System.Drawing.Point(92, 51)
+        Me.Button7.Name = "Button7"
+        Me.Button7.Size = New System.Drawing.Size(86, 39)
+        Me.Button7.TabIndex = 81
+        Me.Button7.Text = "Button7"
+        Me.Button7.Visible = False
+        '
+        'Button6
+        '
+        Me.Button6.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.Button6.Location = New System.Drawing.Point(4, 251)
+        Me.Button6.Name = "Button6"
+        Me.Button6.Size = New System.Drawing.Size(174, 39)
+        Me.Button6.TabIndex = 65
+        Me.Button6.Text = "Button6"
+        Me.Button6.Visible = False
+        '
+        'Button5
+        '
+        Me.Button5.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.Button5.Location = New System.Drawing.Point(4, 211)
+        Me.Button5.Name = "Button5"
+        Me.Button5.Size = New System.Drawing.Size(174, 39)
+        Me.Button5.TabIndex = 64
+        Me.Button5.Text = "Button5"
+        Me.Button5.Visible = False
+        '
+        'Button4
+        '
+        Me.Button4.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.Button4.Location = New System.Drawing.Point(4, 171)
+        Me.Button4.Name = "Button4"
+        Me.Button4.Size = New System.Drawing.Size(174, 39)
+        Me.Button4.TabIndex = 63
+        Me.Button4.Text = "Button4"
+        Me.Button4.Visible = False
+        '
+        'Button3
+        '
+        Me.Button3.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.Button3.Location = New System.Drawing.Point(4, 131)
+        Me.Button3.Name = "Button3"
+        Me.Button3.Size = New System.Drawing.Size(174, 39)
+        Me.Button3.TabIndex = 62
+        Me.Button3.Text = "Button3"
+        Me.Button3.Visible = False
+        '
+        'Button2
+        '
+        Me.Button2.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.Button2.Location = New System.Drawing.Point(4, 91)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(174, 39)
+        Me.Button2.TabIndex = 61
+        Me.Button2.Text = "Button2"
+        Me.Button2.Visible = False
+        '
+        'Button1
+        '
+        Me.Button1.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.Button1.Location = New System.Drawing.Point(4, 51)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(174, 39)
+        Me.Button1.TabIndex = 60
+        Me.Button1.Text = "Button1"
+        Me.Button1.Visible = False
+        '
+        'Teclado
+        '
+        '
+        'Pesquisa
+        '
+        Me.Pesquisa.Font = New System.Drawing.Font("Tahoma", 12.0!, System.Drawing.FontStyle.Regular)
+        Me.Pesquisa.Location = New System.Drawing.Point(4, 13)
+        Me.Pesquisa.Name = "Pesquisa"
+        Me.Pesquisa.Size = New System.Drawing.Size(171, 26)
+        Me.Pesquisa.TabIndex = 87
+        '
+        'ImgMesa
+        '
+        Me.ImgMesa.Image = CType(resources.GetObject("ImgMesa.Image"), System.Drawing.Image)
+        Me.ImgMesa.Location = New System.Drawing.Point(181, 233)
+        Me.ImgMesa.Name = "ImgMesa"
+        Me.ImgMesa.Size = New System.Drawing.Size(56, 57)
+        Me.ImgMesa.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
+        Me.ImgMesa.Visible = False
+        '
+        'Search
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
+        Me.AutoScroll = True
+        Me.ClientSize = New System.Drawing.Size(638, 455)
+        Me.Controls.Add(Me.Panel1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.Name = "Search"
+        Me.Text = "Search"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        Me.Panel1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents ImgSearch As System.Windows.Forms.PictureBox
+    Friend WithEvents Button12 As System.Windows.Forms.Button
+    Friend WithEvents Button8 As System.Windows.Forms.Button
+    Friend WithEvents Button9 As System.Windows.Forms.Button
+    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents Button11 As System.Windows.Forms.Button
+    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents ImgDown As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgUp As System.Windows.Forms.PictureBox
+    Friend WithEvents Teclado As Microsoft.WindowsCE.Forms.InputPanel
+    Friend WithEvents Pesquisa As System.Windows.Forms.TextBox
+    Friend WithEvents ImgMesa As System.Windows.Forms.PictureBox
+End Class
