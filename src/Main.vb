@@ -36,7 +36,12 @@ Public Class Main
             mgr = New AppExecManager(appName)
 
             If mgr.IsFirstInstance Then
-                Application.Run(New Main)
+                ' Mono disposes a main form that closes in its Load (no server, no login) before
+                ' Application.Run shows it; the program has ended all the same.
+                Try
+                    Application.Run(New Main)
+                Catch ex As ObjectDisposedException
+                End Try
             Else
                 MsgBox("Já existe uma instância desta aplicação em execução!", 16, "Erro")
             End If
@@ -236,7 +241,7 @@ Public Class Main
         Dim configfilereader As TextReader = New StreamReader(config_file)
         configfinal = configfilereader.ReadToEnd
 
-        Dim cfg() As String = configfinal.Split(vbCrLf)
+        Dim cfg() As String = configfinal.Split(vbLf)
 
         Password = cfg(0).Trim
         Database = cfg(1).Trim
@@ -566,7 +571,7 @@ Public Class Main
         End If
 
         ' Stops the endless upload loop before the connections it uses are disposed.
-        trd.Abort()
+        trd?.Abort()
         Timer1.Enabled = False
         connectionCE.Close()
         connectionCE.Dispose()
