@@ -648,13 +648,14 @@ Public Class ProdList
         End If
 
         ' A side item is removed only if complementares marks it as optional for its parent
-        ' product. The parent is the nearest line above that does not start with "@".
+        ' product. The parent is the nearest line above that is neither a side item ("@") nor a
+        ' comment (-1), which sits between a product and its side items.
         If codigos.Items(Produtos.SelectedIndex).ToString.First = "@" Then
             Dim CodRaw As String = codigos.Items(Produtos.SelectedIndex)
             CodRaw = CodRaw.Replace("@", "")
 
             Dim i As Integer = Produtos.SelectedIndex - 1
-            While codigos.Items(i).ToString.First = "@"
+            While codigos.Items(i).ToString.First = "@" Or codigos.Items(i).ToString = "-1"
                 i = i - 1
             End While
 

@@ -15,6 +15,7 @@ Friend Class Session
     End Class
 
     Private ReadOnly answers As New Queue(Of Answer)
+    Private failure As Exception
     Public ReadOnly Messages As New List(Of String)
 
     ''' <summary>Acts on the next form of type T, once condition (if any) holds.</summary>
@@ -30,7 +31,6 @@ Friend Class Session
     End Function
 
     Public Sub Run(ByVal program As Action, Optional ByVal seconds As Integer = 90)
-        Dim failure As Exception = Nothing
         Dim ui As New Thread(Sub()
                                  Try
                                      program()
@@ -38,6 +38,8 @@ Friend Class Session
                                      failure = ex
                                  End Try
                              End Sub)
+        Dim unhandled As ThreadExceptionEventHandler = Sub(sender, e) failure = e.Exception
+        AddHandler Application.ThreadException, unhandled
         ui.SetApartmentState(ApartmentState.STA)
         ui.IsBackground = True
         ui.Start()
@@ -45,10 +47,12 @@ Friend Class Session
         Dim poll As Integer = 0
         Dim deadline As DateTime = DateTime.Now.AddSeconds(seconds)
         While ui.IsAlive
-            If DateTime.Now > deadline Then
+            If DateTime.Now > deadline OrElse failure IsNot Nothing Then
+                RemoveHandler Application.ThreadException, unhandled
                 For Each f As Form In VisibleForms()
                     f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
                 Next
+                If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
                 Throw New TimeoutException("The program did not end; answers left: " & answers.Count & "; messages: " & String.Join(" / ", Messages))
             End If
             Thread.Sleep(100)
@@ -72,6 +76,7 @@ Friend Class Session
             End If
             If act IsNot Nothing Then Perform(top, act, shownAt)
         End While
+        RemoveHandler Application.ThreadException, unhandled
         If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
         Assert.True(answers.Count = 0, answers.Count & " answers were never used; messages: " & String.Join(" / ", Messages))
     End Sub
@@ -80,12 +85,14 @@ Friend Class Session
     ''' Waits until the action has returned, or has opened another form, then a little longer so
     ''' that a closed form is gone before the next look.
     ''' </summary>
-    Private Shared Sub Perform(ByVal form As Form, ByVal act As Action(Of Form), ByVal shownAt As Dictionary(Of Form, Integer))
+    Private Sub Perform(ByVal form As Form, ByVal act As Action(Of Form), ByVal shownAt As Dictionary(Of Form, Integer))
         Dim finished As New ManualResetEvent(False)
         Dim known As New HashSet(Of Form)(shownAt.Keys)
         form.BeginInvoke(New MethodInvoker(Sub()
                                                Try
                                                    act(form)
+                                               Catch ex As Exception
+                                                   failure = ex
                                                Finally
                                                    finished.Set()
                                                End Try
