@@ -10,13 +10,15 @@ Public Class Consulta
     End Sub
 
     Private Sub Transferencia(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim vdest As Integer
+        Dim vdest, vtarget As Integer
         ' The origin is the table when one is selected, otherwise the card.
         If selected_mesa > 0 Then
             vdest = selected_mesa
+            vtarget = 1
         Else
 
             vdest = selected_cartao
+            vtarget = 2
         End If
         If EscolhaMesa.ShowDialog = DialogResult.OK Then
             If vdest = selected_mesa Then
@@ -30,13 +32,8 @@ Public Class Consulta
             ' Transfer requests are queued with tipopedido 7. Print requests use 2.
             comcon.CommandText = "INSERT INTO pda (tipopedido, target, numero_target, lugar, posto, pda) VALUES (7, @target, @numero_target, @lugar, @posto, @pda)"
             ' target is 1 for a table and 2 for a card, matching the origin chosen above.
-            If selected_mesa > 0 Then
-                comcon.Parameters.AddWithValue("@target", 1)
-                comcon.Parameters.AddWithValue("@numero_target", vdest)
-            Else
-                comcon.Parameters.AddWithValue("@target", 2)
-                comcon.Parameters.AddWithValue("@numero_target", vdest)
-            End If
+            comcon.Parameters.AddWithValue("@target", vtarget)
+            comcon.Parameters.AddWithValue("@numero_target", vdest)
             comcon.Parameters.AddWithValue("@lugar", selected_mesa)
             comcon.Parameters.AddWithValue("@posto", myPosto)
             comcon.Parameters.AddWithValue("@pda", pda_posto)

@@ -83,7 +83,9 @@ Public Class PedidosTests
         Using restaurant As New Restaurant(defaultTarget:=1)
             Dim run As New Session
             Dim preset As String = Nothing
-            Dim changed, withoutSalada, withoutBife As String()
+            Dim changed As String() = Nothing
+            Dim withoutSalada As String() = Nothing
+            Dim withoutBife As String() = Nothing
             Table(FromMenu(run, "Pedidos"), "5") _
                 .On(Of PRIRETIX.ProdList)(Sub(f) Code(f, "2")) _
                 .On(Of PRIRETIX.EscolhaMeia)(Sub(f) f.Button2.PerformClick()) _
@@ -143,7 +145,10 @@ Public Class PedidosTests
     Public Sub FamiliasSubFamiliasProdutosAndSearchAddProducts()
         Using restaurant As New Restaurant()
             Dim run As New Session
-            Dim familias, seventh, found, listed As String()
+            Dim familias As String() = Nothing
+            Dim seventh As String() = Nothing
+            Dim found As String() = Nothing
+            Dim listed As String() = Nothing
             Table(FromMenu(run, "Pedidos").On(Of PRIRETIX.Target)(Sub(f) f.Mesas.PerformClick()), "5") _
                 .On(Of PRIRETIX.ProdList)(Sub(f) Session.Tap(Session.Over(f.ImgFamilias))) _
                 .On(Of PRIRETIX.Familias)(Sub(f)
