@@ -164,6 +164,10 @@ Public Class Main
                     reader.Close()
                     SqlCon1.Close()
                 End If
+            Catch ex As Exception
+                ' A connection from the pool may open although the server has gone since; its
+                ' first command then fails, and that too is a failed check.
+                bom = False
             Finally
                 command.Parameters.Clear()
                 SqlCon1.Dispose()

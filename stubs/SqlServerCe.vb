@@ -49,8 +49,12 @@ Namespace System.Data.SqlServerCe
             Return found.Groups(1).Value.Trim().Replace("\"c, Path.DirectorySeparatorChar)
         End Function
 
+        ''' <summary>
+        ''' Write-ahead logging lets one connection write while another has a reader open, as SQL Server
+        ''' Compact lets the screens queue requests while the upload thread reads the queue.
+        ''' </summary>
         Public Sub Open()
-            Sqlite = New SqliteConnection("Data Source=" & DataSource(ConnectionString))
+            Sqlite = New SqliteConnection("Data Source=" & DataSource(ConnectionString) & ";Journal Mode=WAL")
             Sqlite.Open()
         End Sub
 

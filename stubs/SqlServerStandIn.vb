@@ -16,6 +16,7 @@ Public Class SqlServerStandIn
 
     Private ReadOnly dataFile As String
     Private ReadOnly listener As TcpListener
+    Private ReadOnly clients As New List(Of TcpClient)
 
     Public Shared Sub Main(ByVal args() As String)
         If args.Length = 0 Then
@@ -49,8 +50,14 @@ Public Class SqlServerStandIn
         End Get
     End Property
 
+    ''' <summary>Stops as a server that goes down: no new connections, and the open ones dropped.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         listener.Stop()
+        SyncLock clients
+            For Each client As TcpClient In clients
+                client.Close()
+            Next
+        End SyncLock
     End Sub
 
     Private Function OpenData() As SqliteConnection
@@ -67,6 +74,9 @@ Public Class SqlServerStandIn
             Catch ex As Exception
                 Exit Sub
             End Try
+            SyncLock clients
+                clients.Add(client)
+            End SyncLock
             Dim worker As New Thread(AddressOf Serve)
             worker.IsBackground = True
             worker.Start(client)

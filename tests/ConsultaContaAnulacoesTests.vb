@@ -151,7 +151,7 @@ Public Class ConsultaContaAnulacoesTests
     End Sub
 
     <Fact>
-    Public Sub AnulacoesIsRefusedOffLine()
+    Public Sub OffLineAnulacoesIsRefusedAndRequestsStillQueue()
         Using restaurant As New Restaurant()
             Dim run As New Session
             Dim main As PRIRETIX.Main = Nothing
@@ -159,17 +159,25 @@ Public Class ConsultaContaAnulacoesTests
             run.On(Of PRIRETIX.Login)(AddressOf Restaurant.LogIn) _
                .On(Of PRIRETIX.Main)(Sub(m)
                                          main = m
+                                         restaurant.LocalSql("INSERT INTO pda (tipopedido, target, numero_target, lugar, posto, pda) VALUES (2, 1, 5, 0, 1, 1)")
                                          restaurant.Server.Dispose()
-                                         SqlClient.SqlConnection.ClearAllPools()
                                      End Sub) _
                .On(Of PRIRETIX.Main)(Sub(m)
                                          offline = Not m.OnPic.Visible
                                          Session.Tap(Session.Titled(m.Panel1, "Anulações"))
-                                     End Sub, Function() main.OffPic.Visible)
+                                     End Sub, Function() main.OffPic.Visible) _
+               .On(Of PRIRETIX.Main)(Sub(m) Session.Tap(Session.Titled(m.Panel1, "Conta"))) _
+               .On(Of PRIRETIX.Target)(Sub(f) f.Mesas.PerformClick())
+            Table(run, "5").On(Of PRIRETIX.EscolhaDoc)(Sub(f)
+                                                         f.Numerario.Checked = True
+                                                         f.Button1.PerformClick()
+                                                     End Sub)
             Finish(run)
             run.Run(AddressOf PRIRETIX.Main.Main)
             Assert.True(offline)
             Assert.Equal({"Necessita de estar online para efectuar esta operação!"}, run.Messages)
+            ' The upload that failed when the server went away left both requests in the queue.
+            Assert.Equal({"2", "3"}, restaurant.LocalSql("SELECT tipopedido FROM pda ORDER BY id"))
         End Using
     End Sub
 

@@ -52,7 +52,8 @@ Friend Class Restaurant
 
     Private Shared Function Rows(ByVal file As String, ByVal sql As String) As List(Of String)
         Dim result As New List(Of String)
-        Using connection As New SqliteConnection("Data Source=" & file), command As New SqliteCommand(sql, connection)
+        ' Journal Mode=Default leaves the local database's write-ahead log as the program set it.
+        Using connection As New SqliteConnection("Data Source=" & file & ";Journal Mode=Default"), command As New SqliteCommand(sql, connection)
             connection.Open()
             Using reader As SqliteDataReader = command.ExecuteReader()
                 While reader.Read()

@@ -43,18 +43,28 @@ Friend Class Session
         ui.SetApartmentState(ApartmentState.STA)
         ui.IsBackground = True
         ui.Start()
-        Dim shownAt As New Dictionary(Of Form, Integer)
-        Dim poll As Integer = 0
-        Dim deadline As DateTime = DateTime.Now.AddSeconds(seconds)
-        While ui.IsAlive
-            If DateTime.Now > deadline OrElse failure IsNot Nothing Then
-                RemoveHandler Application.ThreadException, unhandled
+        Try
+            Drive(ui, DateTime.Now.AddSeconds(seconds))
+        Finally
+            RemoveHandler Application.ThreadException, unhandled
+            ' A program that a failed test left open would hold the single-instance event.
+            If ui.IsAlive Then
                 For Each f As Form In VisibleForms()
                     f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
                 Next
-                If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
-                Throw New TimeoutException("The program did not end; answers left: " & answers.Count & "; messages: " & String.Join(" / ", Messages))
+                ui.Join(10000)
             End If
+        End Try
+        If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
+        Assert.True(answers.Count = 0, answers.Count & " answers were never used; messages: " & String.Join(" / ", Messages))
+    End Sub
+
+    Private Sub Drive(ByVal ui As Thread, ByVal deadline As DateTime)
+        Dim shownAt As New Dictionary(Of Form, Integer)
+        Dim poll As Integer = 0
+        While ui.IsAlive
+            If failure IsNot Nothing Then Exit Sub
+            If DateTime.Now > deadline Then Throw New TimeoutException("The program did not end; answers left: " & answers.Count & "; messages: " & String.Join(" / ", Messages))
             Thread.Sleep(100)
             poll += 1
             Dim top As Form = Nothing
@@ -76,9 +86,6 @@ Friend Class Session
             End If
             If act IsNot Nothing Then Perform(top, act, shownAt)
         End While
-        RemoveHandler Application.ThreadException, unhandled
-        If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
-        Assert.True(answers.Count = 0, answers.Count & " answers were never used; messages: " & String.Join(" / ", Messages))
     End Sub
 
     ''' <summary>
