@@ -1,7 +1,6 @@
 ' Stand-in for Microsoft.WindowsCE.Forms.InputPanel, the handheld's soft keyboard (a device this
 ' machine does not have). It only keeps the Enabled state that the forms switch on and off; the
 ' desktop's own keyboard does the typing.
-Imports System.ComponentModel
 
 Namespace Microsoft.WindowsCE.Forms
 

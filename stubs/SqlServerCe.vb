@@ -2,7 +2,6 @@
 ' machine. It hands the handheld's local database on to SQLite through Mono.Data.Sqlite, with only
 ' the members that the program calls. The SQL runs as given, except that the T-SQL column type
 ' "int IDENTITY(1,1)" becomes SQLite's self-numbering "INTEGER PRIMARY KEY AUTOINCREMENT".
-Imports System.Text.RegularExpressions
 
 Namespace System.Data.SqlServerCe
 

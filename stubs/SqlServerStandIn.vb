@@ -6,10 +6,6 @@
 ' The login's user and password are taken as given.
 '
 '   mono PRIRETIX.Stubs.exe DATAFILE [PORT]      (PORT 1433 by default)
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Text.RegularExpressions
-Imports System.Threading
 
 Public Class SqlServerStandIn
     Implements IDisposable

@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports System.Runtime.ExceptionServices
-
 ''' <summary>
 ''' Runs the program (or a piece of it) on a thread of its own and answers its screens as a user
 ''' would. Each answer waits until a form of its kind is the one shown last, then acts on it on the

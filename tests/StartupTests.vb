@@ -1,5 +1,3 @@
-Imports System.Data.SqlServerCe
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>Jobs 1 to 5 and 10: single instance, first run, start-up sync, login and upload.</summary>
