@@ -48,6 +48,16 @@ Public Class StartupTests
     End Sub
 
     <Fact>
+    Public Sub TheConfigXButtonEndsTheFirstRun()
+        Using restaurant As New Restaurant(withConfig:=False)
+            Dim run As New Session
+            run.On(Of PRIRETIX.Config)(Sub(f) f.Button3.PerformClick())
+            run.Run(AddressOf PRIRETIX.Main.Main)
+            Assert.False(File.Exists(Path.Combine(restaurant.Folder, "config.txt")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ASecondStartWhileOneRunsEnds()
         Using restaurant As New Restaurant(), running As New PRIRETIX.AppExecManager("PRIRETIX")
             Assert.True(running.IsFirstInstance)
