@@ -97,10 +97,6 @@ Public Class SqlServerStandIn
                             Send(stream, Execute(data, Encoding.Unicode.GetString(message, headers, message.Length - headers), New List(Of SqliteParameter), False))
                         Case &H3
                             Send(stream, ExecuteRpc(data, message))
-                        Case &H6
-                            Dim done As New Tokens
-                            done.Done(&HFD, &H20, 0, 0)
-                            Send(stream, done.ToArray())
                     End Select
                 Loop
             End Using
@@ -193,17 +189,11 @@ Public Class SqlServerStandIn
     End Function
 
     ''' <summary>sp_executesql (procedure id 10): the statement, its declarations, then the values.</summary>
-    Private Function ExecuteRpc(ByVal data As SqliteConnection, ByVal message As Byte()) As Byte()
+    Private Shared Function ExecuteRpc(ByVal data As SqliteConnection, ByVal message As Byte()) As Byte()
         Dim reader As New BinaryReader(New MemoryStream(message), Encoding.Unicode)
         reader.ReadBytes(reader.ReadInt32() - 4)
-        Dim nameLength As Integer = reader.ReadUInt16()
-        Dim procedure As String
-        If nameLength = &HFFFF Then
-            procedure = reader.ReadUInt16().ToString()
-        Else
-            procedure = New String(reader.ReadChars(nameLength))
-        End If
-        reader.ReadUInt16()
+        ' 0xFFFF and procedure id 10 (sp_executesql), then the option flags.
+        reader.ReadBytes(6)
         Dim values As New List(Of Object)
         Dim names As New List(Of String)
         While reader.BaseStream.Position < reader.BaseStream.Length
@@ -211,12 +201,6 @@ Public Class SqlServerStandIn
             reader.ReadByte()
             values.Add(ReadValue(reader))
         End While
-        If procedure <> "10" AndAlso procedure.ToLowerInvariant() <> "sp_executesql" Then
-            Dim failure As New Tokens
-            failure.Failure("Only sp_executesql is served here, not " & procedure & ".")
-            failure.Done(&HFD, 2, 0, 0)
-            Return failure.ToArray()
-        End If
         Dim parameters As New List(Of SqliteParameter)
         For i As Integer = 2 To values.Count - 1
             parameters.Add(New SqliteParameter(names(i), values(i)))
@@ -224,65 +208,26 @@ Public Class SqlServerStandIn
         Return Execute(data, CStr(values(0)), parameters, True)
     End Function
 
-    ''' <summary>A parameter's TYPE_INFO and value, for the types that SqlClient sends.</summary>
+    ''' <summary>
+    ''' A parameter's TYPE_INFO and value. SqlClient sends the program's integers as INTN and its text
+    ''' and NULLs as NVARCHAR.
+    ''' </summary>
     Private Shared Function ReadValue(ByVal reader As BinaryReader) As Object
         Dim type As Byte = reader.ReadByte()
         Select Case type
-            Case &HE7, &HEF, &HA7, &HAF
-                Dim maxLength As Integer = reader.ReadUInt16()
-                reader.ReadBytes(5)
-                Dim text As Encoding = If(type = &HE7 OrElse type = &HEF, Encoding.Unicode, Encoding.UTF8)
-                If maxLength = &HFFFF Then
-                    If reader.ReadUInt64() = UInt64.MaxValue Then Return DBNull.Value
-                    Dim whole As New MemoryStream
-                    Do
-                        Dim chunk As Integer = reader.ReadInt32()
-                        If chunk = 0 Then Exit Do
-                        whole.Write(reader.ReadBytes(chunk), 0, chunk)
-                    Loop
-                    Return text.GetString(whole.ToArray())
-                End If
+            Case &HE7
+                reader.ReadBytes(7)
                 Dim length As Integer = reader.ReadUInt16()
                 If length = &HFFFF Then Return DBNull.Value
-                Return text.GetString(reader.ReadBytes(length))
-            Case &H63, &H23
-                reader.ReadInt32()
-                reader.ReadBytes(5)
-                Dim length As Integer = reader.ReadInt32()
-                If length < 0 Then Return DBNull.Value
-                Return If(type = &H63, Encoding.Unicode, Encoding.UTF8).GetString(reader.ReadBytes(length))
-            Case &H6A, &H6C
-                reader.ReadBytes(2)
-                Dim scale As Byte = reader.ReadByte()
-                Dim length As Integer = reader.ReadByte()
-                If length = 0 Then Return DBNull.Value
-                Dim positive As Boolean = reader.ReadByte() = 1
-                Dim magnitude(15) As Byte
-                reader.Read(magnitude, 0, length - 1)
-                Return New Decimal(BitConverter.ToInt32(magnitude, 0), BitConverter.ToInt32(magnitude, 4), BitConverter.ToInt32(magnitude, 8), Not positive, scale)
-            Case &H26, &H6D, &H68, &H6E, &H6F
+                Return Encoding.Unicode.GetString(reader.ReadBytes(length))
+            Case &H26
                 reader.ReadByte()
-                Dim length As Integer = reader.ReadByte()
-                If length = 0 Then Return DBNull.Value
-                Dim value As Byte() = reader.ReadBytes(length)
-                Select Case type
-                    Case &H26
-                        Select Case length
-                            Case 1 : Return CInt(value(0))
-                            Case 2 : Return CInt(BitConverter.ToInt16(value, 0))
-                            Case 4 : Return BitConverter.ToInt32(value, 0)
-                            Case Else : Return BitConverter.ToInt64(value, 0)
-                        End Select
-                    Case &H6D
-                        Return If(length = 4, CDbl(BitConverter.ToSingle(value, 0)), BitConverter.ToDouble(value, 0))
-                    Case &H68
-                        Return CInt(value(0))
-                    Case &H6E
-                        If length = 4 Then Return BitConverter.ToInt32(value, 0) / 10000.0
-                        Return ((CLng(BitConverter.ToInt32(value, 0)) << 32) Or BitConverter.ToUInt32(value, 4)) / 10000.0
-                    Case Else
-                        If length = 4 Then Return New DateTime(1900, 1, 1).AddDays(BitConverter.ToUInt16(value, 0)).AddMinutes(BitConverter.ToUInt16(value, 2)).ToString("yyyy-MM-dd HH:mm:ss")
-                        Return New DateTime(1900, 1, 1).AddDays(BitConverter.ToInt32(value, 0)).AddMilliseconds(BitConverter.ToInt32(value, 4) * 10 / 3.0).ToString("yyyy-MM-dd HH:mm:ss.fff")
+                Select Case reader.ReadByte()
+                    Case 0 : Return DBNull.Value
+                    Case 1 : Return CInt(reader.ReadByte())
+                    Case 2 : Return CInt(reader.ReadInt16())
+                    Case 4 : Return reader.ReadInt32()
+                    Case Else : Return reader.ReadInt64()
                 End Select
             Case Else
                 Throw New IOException("Parameter type 0x" & type.ToString("X2") & " is not served here.")
@@ -382,13 +327,11 @@ Public Class SqlServerStandIn
 
         ''' <summary>
         ''' Each column is sent nullable, as an integer (INTN 4 or 8) when its values are all
-        ''' whole numbers, as FLTN 8 when any is a real or money, else as NVARCHAR; a column of
-        ''' NULLs only takes the kind of its declared type.
+        ''' whole numbers, as FLTN 8 when any is a real or money, else (NULLs only too) as NVARCHAR.
         ''' </summary>
         Public Sub Results(ByVal reader As SqliteDataReader, ByVal rows As List(Of Object()))
             Dim kinds(reader.FieldCount - 1) As Byte
             For column As Integer = 0 To reader.FieldCount - 1
-                Dim declared As String = If(reader.GetDataTypeName(column), "").ToUpperInvariant()
                 Dim kind As Byte = 0
                 For Each row As Object() In rows
                     Dim value As Object = row(column)
@@ -401,10 +344,7 @@ Public Class SqlServerStandIn
                     End If
                     If kind = 0 OrElse valueKind = &HE7 OrElse (valueKind = &H6D AndAlso kind <> &HE7) OrElse (valueKind = 8 AndAlso kind = 4) Then kind = valueKind
                 Next
-                If kind = 0 Then
-                    kind = If(declared.Contains("INT"), CByte(4), If(Regex.IsMatch(declared, "REAL|FLOA|DOUB|MONEY|DEC|NUM"), CByte(&H6D), CByte(&HE7)))
-                End If
-                kinds(column) = kind
+                kinds(column) = If(kind = 0, CByte(&HE7), kind)
             Next
             Write(CByte(&H81))
             Write(CUShort(kinds.Length))
