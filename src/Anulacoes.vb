@@ -207,14 +207,18 @@ Public Class Anulacoes
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
             Exit Sub
         End Try
-        While reader.Read
-            arrayid.Add(reader.Item("id"))
-            Consumo.Items.Add(FormatNumber(reader.Item("qtd"), 2) + " " + reader.Item("descricao"))
-            arrayqtd.Add(reader.Item("qtd"))
-        End While
-        reader.Close()
-        command.Dispose()
-        connection.Close()
+        ' A failed read still closes the reader and the shared connection.
+        Try
+            While reader.Read
+                arrayid.Add(reader.Item("id"))
+                Consumo.Items.Add(FormatNumber(reader.Item("qtd"), 2) + " " + reader.Item("descricao"))
+                arrayqtd.Add(reader.Item("qtd"))
+            End While
+        Finally
+            reader.Close()
+            command.Dispose()
+            connection.Close()
+        End Try
         ' An empty result also closes the form, since there is nothing to cancel.
         If Consumo.Items.Count = 0 Then
             Mensagem.Label1.Text = "Não existe consumo para anular!"

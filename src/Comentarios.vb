@@ -292,9 +292,11 @@ Public Class Comentarios
             results.Read()
             Dim grupo As Integer = results("grupo")
             results.Close()
-            ' A group of 0 or less means the product has no group, and the first group is shown.
+            ' A group of 0 or less means the product has no group, and the first group is shown;
+            ' so does a group that is no longer among the rows.
             If grupo > 0 Then
                 Row = arraycodigo.IndexOf(grupo)
+                If Row < 0 Then Row = 0
             Else
                 Row = 0
             End If

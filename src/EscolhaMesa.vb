@@ -76,6 +76,8 @@ Public Class EscolhaMesa
             Else
                 If e.KeyChar = ChrW(Keys.Back) Then
                     Button4_Click(Button4, Nothing)
+                    ' The character was already removed by hand, so the TextBox must not remove another.
+                    e.Handled = True
                 End If
             End If
         End If

@@ -43,8 +43,9 @@ Public Class Familias
 
         ' With neither a table nor a card selected, the command has no text, and the failure lands
         ' in the Catch, which cancels. A table or card with no row fails on IsDBNull the same way.
+        Dim reader As SqlCeDataReader = Nothing
         Try
-            Dim reader As SqlCeDataReader = comm.ExecuteReader()
+            reader = comm.ExecuteReader()
             reader.Read()
             If reader.IsDBNull(0) Then
                 zona = 0
@@ -114,6 +115,7 @@ Public Class Familias
             Next
 
         Catch
+            If reader IsNot Nothing Then reader.Close()
             comm.Dispose()
             Mensagem.Label1.Text = "Ocorreu um Erro!"
             Mensagem.ShowDialog()
@@ -267,8 +269,9 @@ Public Class Familias
         COMANDO.CommandText = "SELECT COUNT(codigo) AS colunas FROM subfamilias WHERE familia = @familia"
         COMANDO.Parameters.AddWithValue("@familia", CType(sender, Button).Tag)
 
+        Dim LEITOR As SqlCeDataReader = Nothing
         Try
-            Dim LEITOR As SqlCeDataReader = COMANDO.ExecuteReader
+            LEITOR = COMANDO.ExecuteReader
             LEITOR.Read()
 
             If LEITOR.Item("colunas") > 0 Then 'tem sub familias
@@ -308,6 +311,8 @@ Public Class Familias
             End If
 
         Catch
+            If LEITOR IsNot Nothing Then LEITOR.Close()
+            COMANDO.Dispose()
             Mensagem.Label1.Text = "Perdeu a Ligação à Base de Dados!"
             Mensagem.ShowDialog()
         End Try

@@ -10,6 +10,7 @@ Public Class ImageButton
     Dim m_bmpOffscreen As Bitmap
 
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso m_bmpOffscreen IsNot Nothing Then m_bmpOffscreen.Dispose()
         MyBase.Dispose(disposing)
     End Sub
 
@@ -103,13 +104,16 @@ Public Class ImageButton
     ''' a new Bitmap so GetPixel works for any Image type.
     ''' </summary>
     Private Function BackgroundImageColor(ByVal image As Image) As Color
-        Dim pixelBitmap As New Bitmap(image)
-        Return pixelBitmap.GetPixel(0, 0)
+        Using pixelBitmap As New Bitmap(image)
+            Return pixelBitmap.GetPixel(0, 0)
+        End Using
     End Function
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
-        ' The buffer is created once, at the client size of the first paint.
-        If m_bmpOffscreen Is Nothing Then
+        ' The buffer is created at the client size of the first paint, and again when that size
+        ' changes.
+        If m_bmpOffscreen Is Nothing OrElse m_bmpOffscreen.Size <> ClientSize Then
+            If m_bmpOffscreen IsNot Nothing Then m_bmpOffscreen.Dispose()
             m_bmpOffscreen = New Bitmap(ClientSize.Width, ClientSize.Height)
         End If
         Dim b As Brush
@@ -126,6 +130,7 @@ Public Class ImageButton
         End If
 
         g.FillRectangle(b, ClientRectangle) 'preenchimento da img
+        b.Dispose()
         Dim xPos As Integer = 0
         If image IsNot Nothing Then 'para botoes com img
             If Alinhar = Alinhamento.Direita Then
@@ -147,8 +152,10 @@ Public Class ImageButton
             Dim m As New ImageAttributes()
             ' The low and high keys are the same colour, so only pixels of exactly that colour
             ' become transparent.
-            m.SetColorKey(BackgroundImageColor(image), BackgroundImageColor(image))
+            Dim chave As Color = BackgroundImageColor(image)
+            m.SetColorKey(chave, chave)
             g.DrawImage(image, ImageRect, 0, 0, image.Width, image.Height, GraphicsUnit.Pixel, m)
+            m.Dispose()
         End If
         Dim rect As Rectangle = ClientRectangle
         ' DrawRectangle covers Width + 1 by Height + 1 pixels, so without shrinking, the right and
@@ -157,10 +164,11 @@ Public Class ImageButton
         rect.Height = rect.Height - 1
         ' And binds tighter than Or, so this reads (pushed and not flat) or held down.
         If bPushed And Not aFlat Or aDown Then
-            g.DrawRectangle(New Pen(Black), rect) 'desenha a borda
+            g.DrawRectangle(Pens.Black, rect) 'desenha a borda
         ElseIf aShowRect Then
-            g.DrawRectangle(New Pen(SteelBlue), rect)
+            g.DrawRectangle(Pens.SteelBlue, rect)
         End If
+        g.Dispose()
 
         ' Text is drawn straight onto the screen after the buffer is copied, so it is never part
         ' of the buffer.
@@ -196,6 +204,8 @@ Public Class ImageButton
         End If
 
         e.Graphics.DrawString(Text, font, b, rectText)
+        b.Dispose()
+        font.Dispose()
         MyBase.OnPaint(e)
     End Sub
 
@@ -212,10 +222,12 @@ Public Class ImageButton
     Protected Overrides Sub OnMouseDown(ByVal e As System.Windows.Forms.MouseEventArgs)
         bPushed = True
         Invalidate()
+        MyBase.OnMouseDown(e)
     End Sub
     Protected Overrides Sub OnMouseUp(ByVal e As System.Windows.Forms.MouseEventArgs)
         bPushed = False
         Invalidate()
+        MyBase.OnMouseUp(e)
     End Sub
 
 End Class

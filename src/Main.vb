@@ -78,6 +78,8 @@ Public Class Main
             'Check links
             If bom Then Thread.Sleep(5000) Else Thread.Sleep(30000)
             Dim SqlCon1 As New SqlConnection(connection.ConnectionString)
+            Dim SqlCon As SqlCeConnection = Nothing
+            Dim reader2 As SqlCeDataReader = Nothing
             ' The shared command field is also used here, so its CommandType must be set before
             ' the thread starts, and its parameters are cleared in the Finally so each pass starts
             ' empty.
@@ -94,13 +96,12 @@ Public Class Main
                 If bom Then
                     ' Uses its own local connection rather than the shared connectionCE, which
                     ' stays open for the UI.
-                    Dim SqlCon As New SqlCeConnection(connectionCE.ConnectionString)
+                    SqlCon = New SqlCeConnection(connectionCE.ConnectionString)
                     SqlCon.Open()
                     Dim cmd As New SqlCeCommand()
                     cmd.Connection = SqlCon
                     cmd.CommandType = CommandType.Text
                     cmd.CommandText = "SELECT * FROM pda"
-                    Dim reader2 As SqlCeDataReader
                     reader2 = cmd.ExecuteReader
                     ' Each local row is inserted on the server first and deleted locally by id
                     ' only after that insert has returned, so a row leaves the queue only once the
@@ -143,8 +144,12 @@ Public Class Main
                     ' Messages are shown in id order. Each one is deleted only after its dialog is
                     ' closed, so this loop waits while a message is on screen.
                     While reader.Read
-                        Mensagem.Label1.Text = CType(reader("mensagem"), String)
-                        Mensagem.ShowDialog()
+                        ' The dialog is shown on the form's own thread, which this one waits for.
+                        Dim texto As String = CType(reader("mensagem"), String)
+                        Me.Invoke(New MethodInvoker(Sub()
+                                                        Mensagem.Label1.Text = texto
+                                                        Mensagem.ShowDialog()
+                                                    End Sub))
                         ' A second server connection is used for the delete because SqlCon1 still
                         ' has the message reader open, and SqlClient allows only one open reader
                         ' per connection by default.
@@ -166,8 +171,11 @@ Public Class Main
                 End If
             Catch ex As Exception
                 ' A connection from the pool may open although the server has gone since; its
-                ' first command then fails, and that too is a failed check.
+                ' first command then fails, and that too is a failed check. A failed upload leaves
+                ' the local reader and connection open, so they are closed here.
                 bom = False
+                If reader2 IsNot Nothing Then reader2.Close()
+                If SqlCon IsNot Nothing Then SqlCon.Dispose()
             Finally
                 command.Parameters.Clear()
                 SqlCon1.Dispose()
@@ -610,6 +618,7 @@ Public Class Main
                 Me.Close()
             End If
         Catch
+            connection.Close()
             Mensagem.Label1.Text = "Perdeu a Ligação à Base de Dados!"
             Mensagem.ShowDialog()
         End Try

@@ -40,29 +40,33 @@ Public Class MesasAbertas
         cmd.CommandType = CommandType.Text
         ' One row per table and seat below table 1000, with its amounts summed.
         cmd.CommandText = "SELECT mesa, lugar, SUM(valor) AS valor FROM consumo WHERE mesa < 1000 GROUP BY mesa, lugar ORDER BY mesa, lugar"
-        Dim objReader As SqlDataReader
-        objReader = cmd.ExecuteReader()
-        While objReader.Read()
+        Dim objReader As SqlDataReader = Nothing
+        ' A failed read still closes the reader and the shared connection.
+        Try
+            objReader = cmd.ExecuteReader()
+            While objReader.Read()
 
-            Dim value As String = "Mesa " & objReader.Item("mesa").ToString()
-            listitem = New ListViewItem(value)
-            ' A seat of zero or less is shown blank, which ImgOK_Click reads back as subaccount 0.
-            If objReader.Item("lugar") > 0 Then
-                value = CType(objReader.Item("lugar"), String)
-                listitem.SubItems.Add(value)
-            Else
-                listitem.SubItems.Add("")
-            End If
-            listitem.SubItems.Add(FormatCurrency(objReader.Item("valor"), 2))
-            ' This hidden fourth subitem keeps the bare table number, since column 0 carries the
-            ' "Mesa " prefix.
-            listitem.SubItems.Add(objReader.Item("mesa").ToString())
-            Lista.Items.Add(listitem)
+                Dim value As String = "Mesa " & objReader.Item("mesa").ToString()
+                listitem = New ListViewItem(value)
+                ' A seat of zero or less is shown blank, which ImgOK_Click reads back as subaccount 0.
+                If objReader.Item("lugar") > 0 Then
+                    value = CType(objReader.Item("lugar"), String)
+                    listitem.SubItems.Add(value)
+                Else
+                    listitem.SubItems.Add("")
+                End If
+                listitem.SubItems.Add(FormatCurrency(objReader.Item("valor"), 2))
+                ' This hidden fourth subitem keeps the bare table number, since column 0 carries the
+                ' "Mesa " prefix.
+                listitem.SubItems.Add(objReader.Item("mesa").ToString())
+                Lista.Items.Add(listitem)
 
-        End While
-        objReader.Close()
-        cmd.Dispose()
-        connection.Close()
+            End While
+        Finally
+            If objReader IsNot Nothing Then objReader.Close()
+            cmd.Dispose()
+            connection.Close()
+        End Try
 
     End Sub
 

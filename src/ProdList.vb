@@ -83,14 +83,14 @@ Public Class ProdList
 
     Private Sub Comentarios_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        ' Comment lines cannot get comments of their own.
+        ' Comment and side-item ("@") lines cannot get comments of their own.
         If Me.Produtos.SelectedIndex = -1 Then
             Mensagem.Label1.Text = "Seleccione um produto da lista!"
             Mensagem.ShowDialog()
             Exit Sub
         End If
 
-        If codigos.Items(Produtos.SelectedIndex) = -1 Then
+        If codigos.Items(Produtos.SelectedIndex).ToString.First = "@" OrElse codigos.Items(Produtos.SelectedIndex) = -1 Then
             Mensagem.Label1.Text = "Seleccione um produto da lista!"
             Mensagem.ShowDialog()
             Exit Sub
@@ -410,7 +410,7 @@ Public Class ProdList
             End If
 
             adicionado = False
-            Dim QueryCodigo As SqlCeDataReader
+            Dim QueryCodigo As SqlCeDataReader = Nothing
             Dim comandcodigo As New SqlCeCommand
             comandcodigo.Connection = connectionCE
             comandcodigo.CommandType = CommandType.Text
@@ -505,15 +505,15 @@ Public Class ProdList
                 Dim grupo As Integer = QueryCodigo.Item("grupo")
                 QueryCodigo.Close()
 
-                ' A group of 0 means no group, so no automatic comment is asked for.
+                ' A group of 0 means no group, so no automatic comment is asked for; nor is one
+                ' for a group that is no longer among the rows.
                 If grupo > 0 Then
                     comandcodigo.Parameters.Clear()
                     comandcodigo.CommandText = "SELECT comentauto FROM grupos WHERE codigo = @codigo"
                     comandcodigo.Parameters.AddWithValue("@codigo", grupo)
                     QueryCodigo = comandcodigo.ExecuteReader
-                    QueryCodigo.Read()
 
-                    If QueryCodigo.Item("comentauto") = 1 Then
+                    If QueryCodigo.Read() AndAlso QueryCodigo.Item("comentauto") = 1 Then
 
                         QueryCodigo.Close()
                         Comentarios.codigo_produto = codprod.Text
@@ -556,6 +556,7 @@ Public Class ProdList
 
 
             Catch ex As Exception
+                If QueryCodigo IsNot Nothing Then QueryCodigo.Close()
                 comandcodigo.Dispose()
                 Mensagem.Label1.Text = "Ocorreu um Erro! " + ex.Message
                 Mensagem.ShowDialog()
@@ -596,7 +597,7 @@ Public Class ProdList
             Exit Sub
         End If
 
-        If codigos.Items(Produtos.SelectedIndex) = -1 Then
+        If codigos.Items(Produtos.SelectedIndex).ToString.First = "@" OrElse codigos.Items(Produtos.SelectedIndex) = -1 Then
             Mensagem.Label1.Text = "Seleccione um produto da lista!"
             Mensagem.ShowDialog()
             Exit Sub
@@ -811,7 +812,7 @@ Public Class ProdList
         Dim penBorda5 As New Pen(Color.MidnightBlue)
 
         penBorda5.DashStyle = Drawing2D.DashStyle.Solid 'define qual estilo da linha.
-        e.Graphics.DrawRectangle(penBorda5, e.ClipRectangle.X, e.ClipRectangle.Y, e.ClipRectangle.Width - 1, e.ClipRectangle.Height - 1)
+        e.Graphics.DrawRectangle(penBorda5, 0, 0, PanelOpcoes.Width - 1, PanelOpcoes.Height - 1)
         penBorda5.Dispose() 'Libera o recurso GDI para uso de outras unidades.
     End Sub
 

@@ -88,10 +88,11 @@ Public Class Produtos
         cmd_produtos.Parameters.AddWithValue("@familia", Vars.familia)
         cmd_produtos.Parameters.AddWithValue("@subfam", subfamilia)
 
+        Dim oDataReader As SqlCeDataReader = Nothing
         Try
             arraycodigo = New ArrayList
             arraynome = New ArrayList
-            Dim oDataReader As SqlCeDataReader = cmd_produtos.ExecuteReader()
+            oDataReader = cmd_produtos.ExecuteReader()
             While oDataReader.Read
                 ' The short description is used when present and not empty, otherwise the full
                 ' one. arraynome and arraycodigo stay index-aligned, one entry per row.
@@ -124,6 +125,7 @@ Public Class Produtos
 
 
         Catch
+            If oDataReader IsNot Nothing Then oDataReader.Close()
             Mensagem.Label1.Text = "Perdeu a Ligação à Base de Dados!"
             Mensagem.ShowDialog()
             cmd_produtos.Dispose()
@@ -334,16 +336,16 @@ Public Class Produtos
     End Sub
 
     ''' <summary>
-    ''' Disposes the buttons created in Load.
+    ''' Disposes the buttons created in Load, which a failed query leaves unmade.
     ''' </summary>
     Private Sub Produtos_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         arraycodigo.Clear()
         arraynome.Clear()
-        Up.Dispose()
-        Down.Dispose()
-        btMesa.Dispose()
-        btLista.Dispose()
-        btFechar.Dispose()
+        If Up IsNot Nothing Then Up.Dispose()
+        If Down IsNot Nothing Then Down.Dispose()
+        If btMesa IsNot Nothing Then btMesa.Dispose()
+        If btLista IsNot Nothing Then btLista.Dispose()
+        If btFechar IsNot Nothing Then btFechar.Dispose()
 
     End Sub
 

@@ -48,8 +48,8 @@ Public Class SubFamilias
         cmd.CommandText = "SELECT COUNT(codigo) AS colunas FROM subfamilias WHERE familia = @familia"
         cmd.Parameters.AddWithValue("@familia", Vars.familia)
 
+        Dim dr As SqlCeDataReader = Nothing
         Try
-            Dim dr As SqlCeDataReader
             dr = cmd.ExecuteReader
             dr.Read()
             colunas = dr("colunas")
@@ -78,6 +78,7 @@ Public Class SubFamilias
                 End If
             Next
         Catch
+            If dr IsNot Nothing Then dr.Close()
             Mensagem.Label1.Text = "Ocorreu um Erro!"
             Mensagem.ShowDialog()
             cmd.Dispose()
@@ -242,8 +243,8 @@ Public Class SubFamilias
         cmd.Parameters.AddWithValue("@familia", Vars.familia)
         cmd.Parameters.AddWithValue("@subfam", CType(sender, Button).Tag)
 
+        Dim dr As SqlCeDataReader = Nothing
         Try
-            Dim dr As SqlCeDataReader
             dr = cmd.ExecuteReader
             dr.Read()
             If dr("colunas") > 0 Then
@@ -273,6 +274,8 @@ Public Class SubFamilias
                 Mensagem.ShowDialog()
             End If
         Catch
+            If dr IsNot Nothing Then dr.Close()
+            cmd.Dispose()
             Mensagem.Label1.Text = "Perdeu a Ligação à Base de Dados!"
             Mensagem.ShowDialog()
         End Try
@@ -281,14 +284,14 @@ Public Class SubFamilias
     End Sub
 
     ''' <summary>
-    ''' Releases the image buttons created in Load.
+    ''' Releases the image buttons created in Load, which a failed query leaves unmade.
     ''' </summary>
     Private Sub SubFamilias_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
-        arraycodigo.Clear()
-        arraynome.Clear()
-        btMesa.Dispose()
-        Down.Dispose()
-        Up.Dispose()
-        btFechar.Dispose()
+        If arraycodigo IsNot Nothing Then arraycodigo.Clear()
+        If arraynome IsNot Nothing Then arraynome.Clear()
+        If btMesa IsNot Nothing Then btMesa.Dispose()
+        If Down IsNot Nothing Then Down.Dispose()
+        If Up IsNot Nothing Then Up.Dispose()
+        If btFechar IsNot Nothing Then btFechar.Dispose()
     End Sub
 End Class

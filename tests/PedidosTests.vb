@@ -120,8 +120,10 @@ Public Class PedidosTests
                 .On(Of PRIRETIX.ProdList)(Sub(f)
                                               withoutSalada = Lines(f.Produtos)
                                               f.Produtos.SelectedIndex = 2
-                                              Session.Tap(Session.Over(f.ImgDelete))
+                                              Session.Tap(Session.Titled(f.PanelOpcoes, "Comentários"))
                                           End Sub) _
+                .On(Of PRIRETIX.ProdList)(Sub(f) Session.Tap(Session.Titled(f.PanelOpcoes, "Alterar Qtd"))) _
+                .On(Of PRIRETIX.ProdList)(Sub(f) Session.Tap(Session.Over(f.ImgDelete))) _
                 .On(Of PRIRETIX.ProdList)(Sub(f)
                                               f.Produtos.SelectedIndex = 0
                                               Session.Tap(Session.Over(f.ImgDelete))
@@ -136,8 +138,55 @@ Public Class PedidosTests
             Assert.Equal("-2", preset)
             Assert.Equal({"3 (1/2)Bife", "      Bem passado", " Batatas", " Salada", "-3", "-1", "2", "2"}, changed)
             Assert.Equal({"3 (1/2)Bife", "      Bem passado", " Batatas"}, withoutSalada)
-            Assert.Equal({"Quantidade Inválida!", "Este item é obrigatório, não pode ser removido!"}, run.Messages)
+            ' A side item's line takes neither comments nor a quantity of its own.
+            Assert.Equal({"Quantidade Inválida!", "Seleccione um produto da lista!", "Seleccione um produto da lista!", "Este item é obrigatório, não pode ser removido!"}, run.Messages)
             Assert.Empty(withoutBife)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AProductWhoseGroupIsGoneIsAddedAndItsCommentsStartOnTheFirstGroup()
+        Using restaurant As New Restaurant()
+            restaurant.ServerSql("UPDATE produtos SET grupo = 9 WHERE codigo = 500")
+            Dim run As New Session
+            Dim grupo As String = Nothing
+            Table(FromMenu(run, "Pedidos").On(Of PRIRETIX.Target)(Sub(f) f.Mesas.PerformClick()), "5") _
+                .On(Of PRIRETIX.ProdList)(Sub(f)
+                                              Code(f, "500")
+                                              Quantity(f, "")
+                                              f.Produtos.SelectedIndex = 0
+                                              Session.Tap(Session.Titled(f.PanelOpcoes, "Comentários"))
+                                          End Sub) _
+                .On(Of PRIRETIX.Comentarios)(Sub(f)
+                                                 grupo = Session.Over(f.Button1).Text
+                                                 Session.Tap(Session.Over(f.ImgOK))
+                                             End Sub) _
+                .On(Of PRIRETIX.ProdList)(Sub(f) Code(f, ""))
+            Finish(run)
+            run.Run(AddressOf PRIRETIX.Main.Main)
+            Assert.Empty(run.Messages)
+            Assert.Equal("Molhos", grupo)
+            Assert.Equal({"1|5|0|500;|1;|||;"}, Requests(restaurant, 1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AListThatFailsToLoadClosesItsScreenWithItsMessage()
+        Using restaurant As New Restaurant()
+            Dim run As New Session
+            Table(FromMenu(run, "Pedidos").On(Of PRIRETIX.Target)(Sub(f) f.Mesas.PerformClick()), "5") _
+                .On(Of PRIRETIX.ProdList)(Sub(f)
+                                              restaurant.LocalSql("ALTER TABLE produtos RENAME COLUMN descricaocurta TO curta; ALTER TABLE subfamilias RENAME COLUMN descricao TO nome")
+                                              Session.Tap(Session.Over(f.ImgFamilias))
+                                          End Sub) _
+                .On(Of PRIRETIX.Familias)(Sub(f) f.Button1.PerformClick()) _
+                .On(Of PRIRETIX.Familias)(Sub(f) f.Button2.PerformClick()) _
+                .On(Of PRIRETIX.Familias)(Sub(f) Session.Tap(Session.Over(f.ImgBack))) _
+                .On(Of PRIRETIX.ProdList)(Sub(f) Session.Tap(Session.Over(f.PictureBox3)))
+            Finish(run)
+            run.Run(AddressOf PRIRETIX.Main.Main)
+            ' Bebidas opens Produtos straight away, Pratos its SubFamilias; each closes on its failed query.
+            Assert.Equal({"Perdeu a Ligação à Base de Dados!", "Ocorreu um Erro!"}, run.Messages)
         End Using
     End Sub
 

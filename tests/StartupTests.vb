@@ -152,11 +152,22 @@ Public Class StartupTests
         Using restaurant As New Restaurant()
             restaurant.ServerSql("INSERT INTO pda_mensagens (posto, pda, mensagem) VALUES (1, 2, 'Outro PDA'), (1, 1, 'Mesa 5 pronta')")
             Dim run As New Session
+            Dim ui As Thread = Nothing
+            Dim shown As String = Nothing
             run.On(Of PRIRETIX.Login)(AddressOf Restaurant.LogIn) _
-               .On(Of PRIRETIX.Main)(Sub(m) restaurant.LocalSql("INSERT INTO pda (tipopedido, target, numero_target, lugar, produtos, quantidades, posto, pda, comentarios) VALUES (1, 1, 5, 0, '100;', '2;', 1, 1, ';')")) _
-               .On(Of PRIRETIX.Main)(Sub(m) m.Close(), Function() run.Messages.Count = 1 AndAlso restaurant.LocalSql("SELECT * FROM pda").Count = 0 AndAlso restaurant.ServerSql("SELECT * FROM pda_mensagens").Count = 1)
+               .On(Of PRIRETIX.Main)(Sub(m)
+                                         ui = Thread.CurrentThread
+                                         restaurant.LocalSql("INSERT INTO pda (tipopedido, target, numero_target, lugar, produtos, quantidades, posto, pda, comentarios) VALUES (1, 1, 5, 0, '100;', '2;', 1, 1, ';')")
+                                     End Sub) _
+               .On(Of PRIRETIX.Mensagem)(Sub(f)
+                                             ' The message is shown on the program's own thread, not the upload thread.
+                                             shown = f.Label1.Text & "|" & (Thread.CurrentThread Is ui)
+                                             f.Button1.PerformClick()
+                                         End Sub) _
+               .On(Of PRIRETIX.Main)(Sub(m) m.Close(), Function() restaurant.LocalSql("SELECT * FROM pda").Count = 0 AndAlso restaurant.ServerSql("SELECT * FROM pda_mensagens").Count = 1)
             run.Run(AddressOf PRIRETIX.Main.Main)
-            Assert.Equal({"Mesa 5 pronta"}, run.Messages)
+            Assert.Equal("Mesa 5 pronta|True", shown)
+            Assert.Empty(run.Messages)
             Assert.Equal({"Outro PDA"}, restaurant.ServerSql("SELECT mensagem FROM pda_mensagens"))
             Assert.Contains("1|1|5|0|100;|2;|1|1|||;", restaurant.ServerSql("SELECT tipopedido, target, numero_target, lugar, produtos, quantidades, posto, pda, tipopag, vd, comentarios FROM pda"))
         End Using
