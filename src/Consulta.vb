@@ -21,7 +21,8 @@ Public Class Consulta
             vtarget = 2
         End If
         If EscolhaMesa.ShowDialog = DialogResult.OK Then
-            If vdest = selected_mesa Then
+            ' Only a table can be chosen as its own destination; a card's number is no table's.
+            If vtarget = 1 And vdest = selected_mesa Then
                 Mensagem.Label1.Text = "Escolheu a mesma mesa que a de origem!"
                 Mensagem.ShowDialog()
                 Exit Sub

@@ -26,6 +26,8 @@ Public Class ConsultaContaAnulacoesTests
     <Fact>
     Public Sub ConsultaReadsACardAsMesaPlus2000AndTransfersItAsACard()
         Using restaurant As New Restaurant(defaultTarget:=2)
+            ' A table with the card's number is another object, not the origin.
+            restaurant.ServerSql("INSERT INTO mapamesas VALUES (15, 0, 1, 0)")
             Dim run As New Session
             Dim listed As String() = Nothing
             Card(FromMenu(run, "Consulta"), "15") _
@@ -33,11 +35,12 @@ Public Class ConsultaContaAnulacoesTests
                                               listed = Lines(f.Produtos)
                                               Session.Tap(Session.Over(f.ImgTransf))
                                           End Sub)
-            Table(run, "6")
+            Table(run, "15")
             Finish(run)
             run.Run(AddressOf PRIRETIX.Main.Main)
             Assert.Equal({"3,00 Cha|3,00 €", "", "TOTAL|3,00 €"}, listed)
-            Assert.Equal({"2|15|6|||||"}, Requests(restaurant, 7))
+            Assert.Empty(run.Messages)
+            Assert.Equal({"2|15|15|||||"}, Requests(restaurant, 7))
         End Using
     End Sub
 
