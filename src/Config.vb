@@ -1,6 +1,6 @@
 Public Class Config
 
-	Private Sub server_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles posto_input.KeyPress, Posto.KeyPress
+	Private Sub posto_input_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles posto_input.KeyPress, Posto.KeyPress
 		' ChrW(8) is backspace, allowed so typed digits can still be erased.
 		If Not ((e.KeyChar >= "0" And e.KeyChar <= "9") Or e.KeyChar = ChrW(8)) Then
 			e.Handled = True

@@ -5,7 +5,7 @@ Public Class Consulta
     Private btBack As ImageButton
     Private btPrint As ImageButton
     Private btTransfer As ImageButton
-    Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImgBack.Click
+    Private Sub ImgBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImgBack.Click
         Me.DialogResult = Windows.Forms.DialogResult.Abort
     End Sub
 
@@ -53,7 +53,7 @@ Public Class Consulta
         btBack.Imagem = New Bitmap(ImgBack.Image)
         btBack.Location = ImgBack.Location
         btBack.Size = ImgBack.Size
-        AddHandler btBack.Click, AddressOf Me.PictureBox2_Click
+        AddHandler btBack.Click, AddressOf Me.ImgBack_Click
         Panel1.Controls.Add(btBack)
 
         btPrint = New ImageButton
@@ -61,7 +61,7 @@ Public Class Consulta
         btPrint.Imagem = New Bitmap(ImgPrint.Image)
         btPrint.Location = ImgPrint.Location
         btPrint.Size = ImgPrint.Size
-        AddHandler btPrint.Click, AddressOf Me.PictureBox3_Click
+        AddHandler btPrint.Click, AddressOf Me.ImgPrint_Click
         Panel1.Controls.Add(btPrint)
 
         btTransfer = New ImageButton
@@ -135,7 +135,7 @@ Public Class Consulta
         End If
     End Sub
 
-    Private Sub PictureBox3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImgPrint.Click
+    Private Sub ImgPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImgPrint.Click
         Dim comcon As New SqlCeCommand
         comcon.Connection = connectionCE
         comcon.CommandType = CommandType.Text

@@ -40,7 +40,7 @@ Public Class EscolhaMesa
     Private Sub Numero_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Numero.KeyPress
         If (e.KeyChar = ChrW(Keys.Enter)) Then
             ' Enter acts like the OK button, and that handler ignores its sender.
-            PictureBox1_Click(PictureBox3, Nothing)
+            OK_Click(PictureBox3, Nothing)
         Else
             If Not (((e.KeyChar >= "0") And (e.KeyChar <= "9")) _
             Or (e.KeyChar = ChrW(Keys.Back))) Then
@@ -123,13 +123,13 @@ Public Class EscolhaMesa
         Numero.Focus()
     End Sub
 
-    Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Numero.Text = ""
         Mesa.Visible = False
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 
-    Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If Numero.Text = "" Then
             Exit Sub
         End If
@@ -159,7 +159,7 @@ Public Class EscolhaMesa
         OK.Size = Me.PictureBox3.Size
         OK.Location = Me.PictureBox3.Location
         OK.ShowRect = True
-        AddHandler OK.Click, AddressOf PictureBox1_Click
+        AddHandler OK.Click, AddressOf OK_Click
         Panel1.Controls.Add(OK)
         Cancelar = New ImageButton
         Cancelar.AlinharImagem = ImageButton.Alinhamento.Centro
@@ -167,7 +167,7 @@ Public Class EscolhaMesa
         Cancelar.Size = Me.PictureBox4.Size
         Cancelar.Location = Me.PictureBox4.Location
         Cancelar.ShowRect = True
-        AddHandler Cancelar.Click, AddressOf PictureBox2_Click
+        AddHandler Cancelar.Click, AddressOf Cancelar_Click
         Panel1.Controls.Add(Cancelar)
         Lista = New ImageButton
         Lista.AlinharImagem = ImageButton.Alinhamento.Centro

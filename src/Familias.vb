@@ -153,12 +153,12 @@ Public Class Familias
         btFechar.Imagem = New Bitmap(Me.ImgBack.Image)
         btFechar.Size = Me.ImgBack.Size
         btFechar.Location = Me.ImgBack.Location
-        AddHandler btFechar.Click, AddressOf PictureBox2_Click
+        AddHandler btFechar.Click, AddressOf Fechar_Click
         Me.Panel1.Controls.Add(btFechar)
 
     End Sub
 
-    Private Sub PictureBox2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Fechar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 

@@ -6,18 +6,18 @@ Public Class Opcoes
     Private btBack As ImageButton
     Private btOK As ImageButton
 
-    Private Sub server_input_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles posto_input.LostFocus, Posto.LostFocus
+    Private Sub posto_input_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles posto_input.LostFocus, Posto.LostFocus
         Teclado.Enabled = False
     End Sub
 
-    Private Sub server_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles posto_input.KeyPress, Posto.KeyPress
+    Private Sub posto_input_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles posto_input.KeyPress, Posto.KeyPress
         ' Setting Handled drops the key, so only digits and Backspace reach the box.
         If Not (e.KeyChar >= "0" And e.KeyChar <= "9") And e.KeyChar <> ChrW(Keys.Back) Then
             e.Handled = True
         End If
     End Sub
 
-    Private Sub server_input_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles posto_input.GotFocus, Posto.GotFocus
+    Private Sub posto_input_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles posto_input.GotFocus, Posto.GotFocus
         Teclado.Enabled = True
     End Sub
 

@@ -26,7 +26,7 @@ Public Class ProdList
     ''' <summary>
     ''' Closing discards every pending line and returns Cancel, so nothing is queued.
     ''' </summary>
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Fechar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         codprod.Text = ""
         NomeProd.Text = ""
         qtd.Text = ""
@@ -41,10 +41,10 @@ Public Class ProdList
     ''' Enter runs the same action as the Enter button. Only digits, comma and backspace reach the
     ''' field; every other key is swallowed.
     ''' </summary>
-    Private Sub posto_input_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles codprod.KeyPress, qtd.KeyPress
+    Private Sub codprod_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles codprod.KeyPress, qtd.KeyPress
 
         If e.KeyChar = ChrW(Keys.Enter) Then
-            Button2_Click(btEnviar, e)
+            Enviar_Click(btEnviar, e)
         ElseIf Not (e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = ",") And Not e.KeyChar = ControlChars.Back Then
             e.Handled = True
         End If
@@ -156,7 +156,7 @@ Public Class ProdList
         Fechar.Imagem = New Bitmap(PictureBox3.Image)
         Fechar.Size = PictureBox3.Size
         Fechar.Location = PictureBox3.Location
-        AddHandler Fechar.Click, AddressOf Button1_Click_1
+        AddHandler Fechar.Click, AddressOf Fechar_Click
         Panel1.Controls.Add(Fechar)
 
         btEnviar = New ImageButton
@@ -165,7 +165,7 @@ Public Class ProdList
         btEnviar.Imagem = New Bitmap(ImgEnter.Image)
         btEnviar.Size = ImgEnter.Size
         btEnviar.Location = ImgEnter.Location
-        AddHandler btEnviar.Click, AddressOf Button2_Click
+        AddHandler btEnviar.Click, AddressOf Enviar_Click
         Panel1.Controls.Add(btEnviar)
 
         btOpcoes = New ImageButton
@@ -183,7 +183,7 @@ Public Class ProdList
         btFamilias.Size = ImgFamilias.Size
         btFamilias.Location = ImgFamilias.Location
         btFamilias.Flat = True
-        AddHandler btFamilias.Click, AddressOf Button17_Click
+        AddHandler btFamilias.Click, AddressOf Familias_Click
         Panel1.Controls.Add(btFamilias)
 
         btDelete = New ImageButton
@@ -192,7 +192,7 @@ Public Class ProdList
         btDelete.Size = ImgDelete.Size
         btDelete.Location = ImgDelete.Location
         btDelete.Flat = True
-        AddHandler btDelete.Click, AddressOf Button16_Click
+        AddHandler btDelete.Click, AddressOf Delete_Click
         Panel1.Controls.Add(btDelete)
 
         btSearch = New ImageButton
@@ -224,7 +224,7 @@ Public Class ProdList
         btQtd.FontSize = 11
         btQtd.TextAlign = ImageButton.Alinhamento.Esquerda
         btQtd.Text = "Alterar Qtd"
-        AddHandler btQtd.Click, AddressOf Button15_Click
+        AddHandler btQtd.Click, AddressOf Qtd_Click
         PanelOpcoes.Controls.Add(btQtd)
         btQtd.BringToFront()
 
@@ -256,7 +256,7 @@ Public Class ProdList
         End If
     End Sub
 
-    Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Sub Enviar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If objecto.Name = "codprod" Then
 
             If codprod.Text = "" And Produtos.Items.Count = 0 Then
@@ -589,7 +589,7 @@ Public Class ProdList
         objecto = qtd
     End Sub
 
-    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Qtd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         If Me.Produtos.SelectedIndex = -1 Then
             Mensagem.Label1.Text = "Seleccione um produto da lista!"
@@ -640,7 +640,7 @@ Public Class ProdList
         codprod.Focus()
     End Sub
 
-    Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Delete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         If Me.Produtos.SelectedIndex = -1 Then
             Mensagem.Label1.Text = "Seleccione um produto da lista!"
@@ -763,7 +763,7 @@ Public Class ProdList
         End If
     End Sub
 
-    Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Familias_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim result As DialogResult
 
         result = Familias.ShowDialog()

@@ -34,7 +34,7 @@ Public Class Produtos
         Return CType(fValue, Control)
     End Function
 
-    Private Sub PictureBox2_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Fechar_Click(ByVal sender As Object, ByVal e As EventArgs)
         ' Ends the screen with Cancel; VoltarConta ends it with OK, so the caller can tell the two
         ' apart.
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
@@ -144,7 +144,7 @@ Public Class Produtos
         btFechar.Imagem = New System.Drawing.Bitmap(Me.ImgBack.Image)
         btFechar.Size = Me.ImgBack.Size
         btFechar.Location = Me.ImgBack.Location
-        AddHandler btFechar.Click, AddressOf PictureBox2_Click
+        AddHandler btFechar.Click, AddressOf Fechar_Click
         Me.Panel1.Controls.Add(btFechar)
 
         btLista = New ImageButton
@@ -318,9 +318,9 @@ Public Class Produtos
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click, Button2.Click, Button3.Click, Button4.Click, Button5.Click, Button6.Click, Button7.Click, Button8.Click, Button9.Click, Button10.Click, Button11.Click, Button12.Click
         ProdList.objecto = ProdList.codprod
         ProdList.codprod.Text = CType(sender, Button).Tag
-        ProdList.Button2_Click(ProdList.btEnviar, e)
+        ProdList.Enviar_Click(ProdList.btEnviar, e)
         ProdList.objecto = ProdList.qtd
-        ProdList.Button2_Click(ProdList.btEnviar, e)
+        ProdList.Enviar_Click(ProdList.btEnviar, e)
         ProdList.objecto = ProdList.codprod
         ' The notice stays for one Timer1 interval, one second, and shows only when
         ' ProdList.adicionado is set.

@@ -355,13 +355,13 @@ Public Class Search
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click, Button2.Click, Button3.Click, Button4.Click, Button5.Click, Button6.Click, Button7.Click, Button8.Click, Button9.Click, Button10.Click, Button11.Click, Button12.Click
-        ' ProdList.objecto is set before each Button2_Click call, first to codprod holding the
+        ' ProdList.objecto is set before each Enviar_Click call, first to codprod holding the
         ' tapped product's code, then to qtd, and is left on codprod afterwards.
         ProdList.objecto = ProdList.codprod
         ProdList.codprod.Text = CType(sender, Button).Tag
-        ProdList.Button2_Click(ProdList.btEnviar, e)
+        ProdList.Enviar_Click(ProdList.btEnviar, e)
         ProdList.objecto = ProdList.qtd
-        ProdList.Button2_Click(ProdList.btEnviar, e)
+        ProdList.Enviar_Click(ProdList.btEnviar, e)
         ProdList.objecto = ProdList.codprod
         ' This is the same OK result as the table button, so the caller cannot tell the two apart
         ' by DialogResult.

@@ -23,7 +23,7 @@ Public Class SubFamilias
     ''' <summary>
     ''' Back button: Cancel closes the modal form.
     ''' </summary>
-    Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Fechar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 
@@ -97,7 +97,7 @@ Public Class SubFamilias
         btFechar.Imagem = New Bitmap(ImgBack.Image)
         btFechar.Size = ImgBack.Size
         btFechar.Location = ImgBack.Location
-        AddHandler btFechar.Click, AddressOf PictureBox2_Click
+        AddHandler btFechar.Click, AddressOf Fechar_Click
         Panel1.Controls.Add(btFechar)
 
         Up = New ImageButton

@@ -36,14 +36,14 @@ Friend Module Flows
     Public Sub Code(ByVal f As PRIRETIX.ProdList, ByVal text As String)
         PRIRETIX.ProdList.objecto = f.codprod
         f.codprod.Text = text
-        f.Button2_Click(f.btEnviar, EventArgs.Empty)
+        f.Enviar_Click(f.btEnviar, EventArgs.Empty)
     End Sub
 
     ''' <summary>Enters a quantity in ProdList and presses Enter.</summary>
     Public Sub Quantity(ByVal f As PRIRETIX.ProdList, ByVal text As String)
         PRIRETIX.ProdList.objecto = f.qtd
         f.qtd.Text = text
-        f.Button2_Click(f.btEnviar, EventArgs.Empty)
+        f.Enviar_Click(f.btEnviar, EventArgs.Empty)
     End Sub
 
     Public Function Lines(ByVal list As ListBox) As String()
