@@ -10,19 +10,19 @@ Public Class Consulta
     End Sub
 
     Private Sub Transferencia(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim vdest, vtarget As Integer
+        Dim vorigem, vtarget As Integer
         ' The origin is the table when one is selected, otherwise the card.
         If selected_mesa > 0 Then
-            vdest = selected_mesa
+            vorigem = selected_mesa
             vtarget = 1
         Else
 
-            vdest = selected_cartao
+            vorigem = selected_cartao
             vtarget = 2
         End If
         If EscolhaMesa.ShowDialog = DialogResult.OK Then
             ' Only a table can be chosen as its own destination; a card's number is no table's.
-            If vtarget = 1 And vdest = selected_mesa Then
+            If vtarget = 1 And vorigem = selected_mesa Then
                 Mensagem.Label1.Text = "Escolheu a mesma mesa que a de origem!"
                 Mensagem.ShowDialog()
                 Exit Sub
@@ -34,7 +34,7 @@ Public Class Consulta
             comcon.CommandText = "INSERT INTO pda (tipopedido, target, numero_target, lugar, posto, pda) VALUES (7, @target, @numero_target, @lugar, @posto, @pda)"
             ' target is 1 for a table and 2 for a card, matching the origin chosen above.
             comcon.Parameters.AddWithValue("@target", vtarget)
-            comcon.Parameters.AddWithValue("@numero_target", vdest)
+            comcon.Parameters.AddWithValue("@numero_target", vorigem)
             comcon.Parameters.AddWithValue("@lugar", selected_mesa)
             comcon.Parameters.AddWithValue("@posto", myPosto)
             comcon.Parameters.AddWithValue("@pda", pda_posto)
