@@ -1,8 +1,8 @@
 Public Class Config
 
 	Private Sub posto_input_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles posto_input.KeyPress, Posto.KeyPress
-		' ChrW(8) is backspace, allowed so typed digits can still be erased.
-		If Not ((e.KeyChar >= "0" And e.KeyChar <= "9") Or e.KeyChar = ChrW(8)) Then
+		' Backspace is allowed so typed digits can still be erased.
+		If Not ((e.KeyChar >= "0" And e.KeyChar <= "9") Or e.KeyChar = ChrW(Keys.Back)) Then
 			e.Handled = True
 		End If
 	End Sub

@@ -27,7 +27,7 @@ Public Class Main
 
     ''' <summary>
     ''' Allows only one running instance. The manager is disposed in the Finally even if the form
-    ''' throws. Style 16 shows the critical icon.
+    ''' throws.
     ''' </summary>
     Public Shared Sub Main()
 
@@ -43,7 +43,7 @@ Public Class Main
                 Catch ex As ObjectDisposedException
                 End Try
             Else
-                MsgBox("Já existe uma instância desta aplicação em execução!", 16, "Erro")
+                MsgBox("Já existe uma instância desta aplicação em execução!", MsgBoxStyle.Critical, "Erro")
             End If
         Finally
             If (mgr IsNot Nothing) Then mgr.Dispose()

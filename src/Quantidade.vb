@@ -6,7 +6,7 @@ Public Class Quantidade
 
     Private Sub Numero_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Numero.KeyPress
         ' Only digits, the comma and backspace reach the box.
-        If Not ((e.KeyChar >= "0" And e.KeyChar <= "9") Or e.KeyChar = "," Or e.KeyChar = ChrW(8)) Then
+        If Not ((e.KeyChar >= "0" And e.KeyChar <= "9") Or e.KeyChar = "," Or e.KeyChar = ChrW(Keys.Back)) Then
             e.Handled = True
         End If
     End Sub

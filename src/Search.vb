@@ -349,7 +349,7 @@ Public Class Search
 
     Private Sub Pesquisa_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Pesquisa.KeyPress
         ' Enter runs the same search as the search button.
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             Pesquisar(Pesquisa, e)
         End If
     End Sub
