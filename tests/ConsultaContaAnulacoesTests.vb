@@ -1,4 +1,4 @@
-''' <summary>Jobs 7 to 9: Consulta, Conta and Anulações for a table or a card.</summary>
+''' <summary>Consulta, Conta and Anulações for a table or a card.</summary>
 Public Class ConsultaContaAnulacoesTests
 
     <Fact>

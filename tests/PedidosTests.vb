@@ -1,4 +1,4 @@
-''' <summary>Job 6: taking an order from the table or card to the queued request.</summary>
+''' <summary>Taking an order from the table or card to the queued request.</summary>
 Public Class PedidosTests
 
     <Fact>

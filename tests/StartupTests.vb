@@ -1,6 +1,6 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-''' <summary>Jobs 1 to 5 and 10: single instance, first run, start-up sync, login and upload.</summary>
+''' <summary>Single instance, first run, start-up sync, login and upload.</summary>
 Public Class StartupTests
 
     <Fact>
